@@ -482,6 +482,9 @@ SaveError:
                 gUpLoad = 0
             End If
 
+            ' Mono never raises Comm1.DataReceived, so there each tick hands waiting bytes to its handler.
+            If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Comm1.IsOpen AndAlso Comm1.BytesToRead > 0 Then Data_Received(Comm1, EventArgs.Empty)
+
             ' Register 2 is temperature in tenths, so 235 shows as 23.5.
             TxtLux.Text = CStr(HoldRegs(1))
             TxtTemp.Text = CStr(HoldRegs(2) / 10)

@@ -139,7 +139,7 @@ Module Modbus
     Public bCommsDownload As Boolean
     Public Baudrate As String
     Public Parity As String
-    Public BaudIndex As Byte
+    Public BaudIndex As Short
     Public ParityIndex As Byte
 
     ''' <summary>
