@@ -2,27 +2,26 @@
 ' end of a pseudo-terminal pair (stubs/sensor.sh makes the pair and starts it).
 ' Usage: mono SensorStandIn.exe DEVICE ADDRESS LIGHT TEMPERATURE_IN_TENTHS
 ' Function 3 reads from its register table; function 16 stores into it and echoes the header. A
-' request with a bad CRC or for another address gets no answer.
+' request with a bad CRC or for another address than register 30 holds gets no answer.
 Module SensorStandIn
     Private ReadOnly Registers(400) As Integer
 
     Sub Main(ByVal args As String())
-        Dim address As Integer = CInt(args(1))
         Registers(1) = CInt(args(2))
         Registers(2) = CInt(args(3))
-        Registers(30) = address
+        Registers(30) = CInt(args(1))
         Registers(31) = 3
         Registers(32) = 0
         ' One stream each way: Mono's FileStream sends read bytes back with the next write when one
         ' stream does both on a terminal.
         Using line As New IO.FileStream(args(0), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Write),
               answer As New IO.FileStream(args(0), IO.FileMode.Open, IO.FileAccess.Write, IO.FileShare.Read)
-            Console.WriteLine("Sensor stand-in at address {0} on {1}", address, args(0))
+            Console.WriteLine("Sensor stand-in at address {0} on {1}", args(1), args(0))
             Do
                 Dim request As List(Of Byte) = ReadRequest(line)
                 If request Is Nothing Then Exit Do
                 Dim n As Integer = request.Count
-                If request(0) <> address OrElse Crc16(request, n - 2) <> request(n - 2) + 256 * request(n - 1) Then Continue Do
+                If request(0) <> Registers(30) OrElse Crc16(request, n - 2) <> request(n - 2) + 256 * request(n - 1) Then Continue Do
                 Dim first As Integer = request(2) * 256 + request(3) + 1
                 Dim count As Integer = request(4) * 256 + request(5)
                 Dim reply As New List(Of Byte)(request.GetRange(0, 6))
