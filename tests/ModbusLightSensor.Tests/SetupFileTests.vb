@@ -9,10 +9,14 @@ Public Class SetupFileTests
                          form.RB1Temp.Checked = True
                          form.txtOC1Lo.Text = "20.5"
                          form.txtOC1Hi.Text = "30"
+                         form.OC1LoThreshEnable.Checked = False
                          form.OC1HiThreshEnable.Checked = True
+                         form.RB1Whithin.Checked = True
                          form.RB2Lux.Checked = True
                          form.txtOC2Lo.Text = "150"
+                         form.RBVModeL.Checked = True
                          form.txtVHi.Text = "900"
+                         form.CboBaudRate.SelectedIndex = 2
                          form.TxtAddress.Text = "1"
                          Modbus.HoldRegs(3) = 1
                          Modbus.HoldRegs(6) = 66

@@ -2,7 +2,12 @@ Public Class StartTests
     <Fact>
     Public Sub MainWindowOpensWithItsListsAndCrcTables()
         UiThread.Run(Sub()
-                         Dim form As FrmMain = UiThread.MainForm()
+                         ' A new main window, made as My.Application makes it.
+                         Global.ModbusLightSensor.My.MyProject.Forms.FrmMain = Nothing
+                         Dim app As New Global.ModbusLightSensor.My.MyApplication()
+                         app.GetType().GetMethod("OnCreateMainForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(app, Nothing)
+                         Dim form As FrmMain = app.GetType().GetProperty("MainForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(app)
+                         Assert.Same(form, UiThread.MainForm())
                          Assert.Equal("9600", form.CboBaudRate.Text)
                          Assert.Equal(7, form.CboBaudRate.Items.Count)
                          Assert.Equal({"NONE", "ODD", "EVEN"}, form.CboParity.Items.Cast(Of String)())
