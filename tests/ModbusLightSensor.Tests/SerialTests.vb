@@ -6,6 +6,8 @@ Public Class SerialTests
         Dim form As FrmMain = UiThread.MainForm()
         Modbus.PollAddress = 1
         Modbus.skip = False
+        Modbus.HoldRegs(1) = 0
+        Modbus.HoldRegs(2) = 0
         Modbus.OpenComPort1(Sensor.Link, "9600", 8, "None", 1)
         Assert.True(UiThread.PumpUntil(Function() form.TxtLux.Text = light))
         Return form
@@ -43,14 +45,14 @@ Public Class SerialTests
     <Fact>
     Public Sub PollShowsWhatTheSensorHolds()
         UiThread.Run(Sub()
-                         For Each reading As Integer() In {({400, 235}), ({750, 301})}
+                         For Each reading As Integer() In {({123, 187}), ({750, 301})}
                              Using sensor As New Sensor(reading(0), reading(1))
                                  Dim form As FrmMain = Connect(CStr(reading(0)))
                                  Assert.True(UiThread.PumpUntil(Function() form.TxtTemp.Text = CStr(reading(1) / 10)))
                                  Assert.InRange(form.Shape2.Width, reading(0) * 256 \ 800 - 1, reading(0) * 256 \ 800 + 1)
                                  Assert.InRange(form.Shape4.Width, (reading(1) - 150) * 256 \ 200 - 1, (reading(1) - 150) * 256 \ 200 + 1)
                                  Assert.Equal({"OFF", "OFF"}, {form.LblOC1.Text, form.LblOC2.Text})
-                                 Assert.True(form.txtTx.Text.StartsWith("  1  3  0"), reading(0) & "|" & form.txtTx.Text & "|" & form.txtRx.Text & "|" & form.Comm1.IsOpen)
+                                 Assert.StartsWith("  1  3  0", form.txtTx.Text)
                              End Using
                          Next
                      End Sub)
