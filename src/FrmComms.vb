@@ -52,7 +52,7 @@ Partial Friend Class FrmComms
 		CboBaudRate.Items.Add("38400")
         CboBaudRate.Items.Add("57600")
         CboBaudRate.Items.Add("115200")
-        ' BaudIndex must lie within 0 to 6 or this assignment throws. The next line then reselects
+        ' BaudIndex must lie within -1 to 6 or this assignment throws. The next line then reselects
         ' by the saved rate text.
         CboBaudRate.SelectedIndex = Modbus.BaudIndex
         CboBaudRate.Text = Modbus.Baudrate
