@@ -2,12 +2,15 @@
  * fails there on TIOCMGET ("Inappropriate ioctl for device"). Loaded with LD_PRELOAD, this ioctl
  * passes every call through and, only where TIOCMGET or TIOCMSET fails with ENOTTY, answers
  * success (TIOCMGET with no signals set).
+ * A pseudo-terminal also drops PARENB, so glibc's tcsetattr fails with EINVAL when even parity is
+ * asked for; this tcsetattr passes every call through and answers success only in that case.
  * Build: gcc -shared -fPIC -o stubs/ptyshim.so stubs/ptyshim.c -ldl */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
 #include <stdarg.h>
 #include <sys/ioctl.h>
+#include <termios.h>
 
 int ioctl(int fd, unsigned long request, ...)
 {
@@ -27,5 +30,18 @@ int ioctl(int fd, unsigned long request, ...)
             *(int *)arg = 0;
         return 0;
     }
+    return rc;
+}
+
+int tcsetattr(int fd, int actions, const struct termios *t)
+{
+    static int (*real_tcsetattr)(int, int, const struct termios *);
+    int rc;
+
+    if (!real_tcsetattr)
+        real_tcsetattr = (int (*)(int, int, const struct termios *))dlsym(RTLD_NEXT, "tcsetattr");
+    rc = real_tcsetattr(fd, actions, t);
+    if (rc == -1 && errno == EINVAL && (t->c_cflag & PARENB))
+        return 0;
     return rc;
 }
