@@ -1,5 +1,3 @@
-Imports System.Collections.Concurrent
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
