@@ -508,8 +508,8 @@ SaveError:
             gAddress = HoldRegs(30)
             gBaudRate = HoldRegs(31)
             If HoldRegs(32) = 0 Then gsParity = "NONE"
-            If HoldRegs(32) = 1 Then gsParity = "EVEN"
-            If HoldRegs(32) = 2 Then gsParity = "ODD"
+            If HoldRegs(32) = 1 Then gsParity = "ODD"
+            If HoldRegs(32) = 2 Then gsParity = "EVEN"
 
             ' The bar length is the reading's fraction of the lo-hi range applied to the 256-pixel
             ' background shape. It is worked in twips, then converted back. For example, 400 lux

@@ -195,6 +195,7 @@ Public Class SerialTests
                          End Sub, Function(f) f.Command8, 30, {1, 4, 1}, Function(f) f.Button1,
                          Sub(f, sensor)
                              Assert.Equal({"1", "19200", "ODD"}, {f.TxtAddress.Text, f.CboBaudRate.Text, f.CboParity.Text})
+                             Assert.True(UiThread.PumpUntil(Function() Modbus.gsParity = "ODD"))
                              f.Command9.PerformClick()
                              Assert.True(UiThread.PumpUntil(Function() Not f.Comm1.IsOpen AndAlso f.txtTx.Text = "Comm port not configured"))
                          End Sub)
