@@ -845,7 +845,7 @@ Module Modbus
             LRC = LRC + OutBuf(i)
             LRC = LRC And &HFF
         Next i
-        LRC = 256
+        LRC = (256 - LRC) And &HFF
         Return LRC   'check number of chars included ?
     End Function
 
@@ -860,7 +860,7 @@ Module Modbus
             LRC = LRC + InBuf(i)
             LRC = LRC And &HFF
         Next i
-        LRC = 256
+        LRC = 256 - LRC
         If LRC = 256 Then LRC = 0
         Return LRC   'check number of chars included ?
     End Function

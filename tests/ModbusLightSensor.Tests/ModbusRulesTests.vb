@@ -27,6 +27,15 @@ Public Class ModbusRulesTests
     End Sub
 
     <Fact>
+    Public Sub LrcIsTheTwosComplementOfTheByteSum()
+        For Each frame As Integer() In {({1, 3, 0, 0, 0, 1, 251}), ({0, 0, 0})}
+            frame.CopyTo(Modbus.OutBuf, 0)
+            frame.CopyTo(Modbus.InBuf, 0)
+            Assert.Equal({frame(frame.Length - 1), frame(frame.Length - 1)}, {Modbus.CalcTxLRC(frame.Length - 1), Modbus.CalcRxLRC(frame.Length - 1)})
+        Next
+    End Sub
+
+    <Fact>
     Public Sub StoreReadingsKeepsOnlyTheReplyToTheRequest()
         Modbus.RxRTUAddr = 1
         Modbus.RxModFunc = 3
