@@ -788,7 +788,8 @@ SaveError:
 	''' <summary>
 	''' Builds one Modbus RTU reply byte by byte in InBuf and returns 1 only after a frame whose CRC
 	''' matches has been handed to StoreReadings_Modbus. The outer loop keeps reading until that
-	''' happens. Clearing skip on the way out lets the next Timer1 tick send its request.
+	''' happens, or returns 0 once a second passes with no byte, as after a bad CRC, a partial frame
+	''' or a closed port. Clearing skip on the way out lets the next Timer1 tick send its request.
 	''' </summary>
 	Public Function ReadComPort_Modbus(ByRef Index As Short, ByVal iRTU As Short, ByRef Stage As Short) As Object
 		Static NumBytes As Short
@@ -808,6 +809,7 @@ SaveError:
         Dim tVal As Short
         Dim b As Boolean
         Dim FoundBegin As Boolean
+        Dim Waiting As Stopwatch = Stopwatch.StartNew()
         done = 0
 
         Do
@@ -826,6 +828,7 @@ SaveError:
                     If Comm1.BytesToRead Then
                         Len = Comm1.BytesToRead
                         temp = Comm1.ReadByte()
+                        Waiting.Restart()
                         ' If comms working on reply
                         txtRx.Text = txtRx.Text & " " & Str(temp)
                         LookAt = temp
@@ -901,7 +904,7 @@ SaveError:
                 End If
                 b = (Len > 0)
             Loop While b
-            b = done = 0
+            b = done = 0 And Waiting.ElapsedMilliseconds < 1000
         Loop While b
         ReadComPort_Modbus = done
         skip = False

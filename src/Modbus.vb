@@ -1147,9 +1147,9 @@ Module Modbus
 
     Public Sub ClearComPort()
         Dim t As String
-        Do
+        Do While FrmMain.Comm1.BytesToRead > 0
             t = FrmMain.Comm1.ReadByte
-        Loop Until t = ""
+        Loop
     End Sub
 
     ''' <summary>

@@ -78,8 +78,27 @@ Public Class SerialTests
                                  Assert.True(UiThread.PumpUntil(Function() form.Comm1.BytesToRead = replies.Length))
                                  Assert.Equal(1, form.ReadComPort_Modbus(0, 1, 0))
                                  Assert.Equal({5, 6}, {Modbus.HoldRegs(1), Modbus.HoldRegs(2)})
+
+                                 ' A lone reply with a bad CRC ends the read with 0; ClearComPort empties the line and returns
+                                 ' rather than wait on a read past its end.
+                                 Using line As New IO.FileStream(device, IO.FileMode.Open, IO.FileAccess.Write)
+                                     line.Write(replies, 9, 9)
+                                 End Using
+                                 Assert.True(UiThread.PumpUntil(Function() form.Comm1.BytesToRead = 9))
+                                 Dim read As Threading.Tasks.Task(Of Object) = Threading.Tasks.Task.Run(Function() form.ReadComPort_Modbus(0, 1, 0))
+                                 Assert.True(read.Wait(5000))
+                                 Assert.Equal(0, read.Result)
+                                 Assert.Equal({5, 6}, {Modbus.HoldRegs(1), Modbus.HoldRegs(2)})
+                                 Using line As New IO.FileStream(device, IO.FileMode.Open, IO.FileAccess.Write)
+                                     line.Write(replies, 0, 3)
+                                 End Using
+                                 Assert.True(UiThread.PumpUntil(Function() form.Comm1.BytesToRead = 3))
+                                 form.Comm1.ReadTimeout = 1000
+                                 Modbus.ClearComPort()
+                                 Assert.Equal(0, form.Comm1.BytesToRead)
                              Finally
                                  form.Comm1.Close()
+                                 form.Comm1.ReadTimeout = IO.Ports.SerialPort.InfiniteTimeout
                                  form.Timer1.Enabled = True
                              End Try
                          End Sub)
