@@ -206,10 +206,9 @@ Friend Class FrmMain
 		CMFile1Open.Title = "Open SetUp File"
 		CMFile1Open.Filter = "All files (*.SUF)|*.SUF"
 		CMFile1Open.FilterIndex = 2
-        CMFile1Open.ShowDialog()
+        If CMFile1Open.ShowDialog() = DialogResult.Cancel Then Exit Sub
         gSourceFile = CMFile1Open.FileName
-		' Dir returns the bare file name when the file exists and an empty string otherwise,
-		' including after a cancelled dialog.
+		' Dir returns the bare file name when the file exists and an empty string otherwise.
 		Dim FoundFile As String = Dir(gSourceFile)
 		Dim FirstTime As Short
 		FirstTime = InStr(1, gSourceFile, FoundFile, CompareMethod.Text)
