@@ -272,21 +272,7 @@ SaveError:
 		' Counts ticks. At 200 ms per tick, skip is forced clear every 21 ticks (about 4.2 s), so
 		' a missing reply does not block requests for good.
 		Static i As Byte
-		Dim RetVal As Short
-		Dim bTemp As Boolean
-		Dim b1HexOut As Boolean
-		Dim b2HexOut As Boolean
-		Dim temp_byte(3) As Byte
-		Dim X As Short
-        Dim bytval(4) As Byte
         Dim percent As Integer
-        Dim Ctrl As Short
-        Dim Hyst As Short
-        Dim alm As Short
-		Dim OCon As Short
-        Dim Flag As Short
-        Dim tStr As String
-        Dim tTmp As Short
 		' Save stays disabled until a file name has come from Load or Save As.
 		If gSourceFile = "" Then
 			mnuSave.Enabled = False
@@ -794,20 +780,11 @@ SaveError:
 		Static NumBytes As Short
         Static InPkt As Short
         Static mInIndex As Short
-        Static val_CRC As Short
         Static ModbusPktLen As Short
         Dim Len As Short
-        Dim BCheck As Object
         Dim LookAt As Short
         Dim RetVal As Short
-        Dim temp As Object
-        Dim NumError As Object
-        Dim mStage As Short
-        Dim tmrTmp As Short
         Dim done As Short
-        Dim tVal As Short
-        Dim b As Boolean
-        Dim FoundBegin As Boolean
         Dim Waiting As Stopwatch = Stopwatch.StartNew()
         done = 0
 
@@ -820,17 +797,15 @@ SaveError:
                 mInIndex = 0
                 Stage = 1
             End If
-            tVal = 0
             Do
                 Len = 0
                 If Comm1.IsOpen Then
                     If Comm1.BytesToRead Then
                         Len = Comm1.BytesToRead
-                        temp = Comm1.ReadByte()
+                        LookAt = Comm1.ReadByte()
                         Waiting.Restart()
                         ' If comms working on reply
-                        txtRx.Text = txtRx.Text & " " & Str(temp)
-                        LookAt = temp
+                        txtRx.Text = txtRx.Text & " " & Str(LookAt)
                         RetVal = -1
                         If NumBytes = 0 Then
                             InPkt = 0
@@ -885,11 +860,10 @@ SaveError:
                         End If
                         If NumBytes = ModbusPktLen - 1 Then
                             'eof
-                            CRC16(Index, ModbusPktLen - 2, 0)
+                            CRC16(Index, ModbusPktLen - 2, Inp)
                             If (CRCHi = InBuf(NumBytes - 1)) And (CRCLo = InBuf(NumBytes)) Then
                                 StoreReadings_Modbus()
                                 done = 1
-                            Else
                             End If
                             ' The counter resets whether or not the CRC matched, so the next byte
                             ' is treated as a new address.
@@ -901,10 +875,8 @@ SaveError:
                         End If
                     End If
                 End If
-                b = (Len > 0)
-            Loop While b
-            b = done = 0 And Waiting.ElapsedMilliseconds < 1000
-        Loop While b
+            Loop While Len > 0
+        Loop While done = 0 And Waiting.ElapsedMilliseconds < 1000
         ReadComPort_Modbus = done
         skip = False
     End Function

@@ -148,9 +148,8 @@ Module Modbus
     ''' result is left only in CRCHi and CRCLo.
     ''' </summary>
     Sub Reg_CRC16(ByRef Seed1 As Integer, ByRef Seed2 As Integer, ByRef SNo As String, ByRef Datalen As Short)
-        Dim ret, ret2 As Integer
         Dim i As Integer
-        Dim tmpcrch, TmpBufByte, tt1, tt2, tt3, tt4 As Integer
+        Dim tmpcrch, TmpBufByte As Integer
 
         CRCHi = Seed1
         CRCLo = Seed2
@@ -162,17 +161,11 @@ Module Modbus
             tmpcrch = CRCHi Xor TmpBufByte
             tmpcrch = tmpcrch And 255
 
-            tt1 = (CRCH(tmpcrch))
             CRCHi = (CRCLo Xor CRCH(tmpcrch))
             CRCHi = CRCHi And 255
 
-            tt2 = CRCHi
             CRCLo = CRCL(tmpcrch)
-            tt3 = CRCLo
         Next
-        ret = CRCHi And &HFFS
-        ret2 = CRCLo And &HFFS
-        Return
     End Sub
     ''' <summary>
     ''' Table-driven CRC over the first Datalen bytes of InBuf (direction Inp) or OutBuf (anything
@@ -182,16 +175,15 @@ Module Modbus
     Public Function CRC16(ByRef ind As Short, ByRef Datalen As Short, ByRef direction As Short) As Integer
 
         '******************************************** 
-        Dim CRCx As Integer
         Dim ret, ret2 As Integer
-        Dim TmpBufByte, tt1, tt2, tt3, tmpcrch As Integer
+        Dim TmpBufByte, tmpcrch As Integer
         Dim i As Integer
 
         ' Every frame starts from 255/255, so results never carry over between calls.
         CRCHi = &HFFS
         CRCLo = &HFFS
         For i = 0 To Datalen - 1
-            If direction = inp Then
+            If direction = Inp Then
                 TmpBufByte = InBuf(i)
             Else
                 TmpBufByte = OutBuf(i)
@@ -201,13 +193,10 @@ Module Modbus
             tmpcrch = CRCHi Xor TmpBufByte
             tmpcrch = tmpcrch And 255
 
-            tt1 = (CRCH(tmpcrch))
             CRCHi = (CRCLo Xor CRCH(tmpcrch))
             CRCHi = CRCHi And 255
 
-            tt2 = CRCHi
             CRCLo = CRCL(tmpcrch)
-            tt3 = CRCLo
 
         Next
         ret = CRCHi And &HFFS
@@ -216,10 +205,7 @@ Module Modbus
 
         ' The packed value puts CRCHi in the upper byte, the same order in which the frame
         ' builders send the two bytes.
-        CRCx = ret
-        CRCx = CRCx * 256
-        CRCx += ret2
-        CRC16 = CRCx
+        CRC16 = ret * 256 + ret2
 
     End Function
     ''' <summary>
@@ -768,7 +754,7 @@ Module Modbus
 
         ' The return value is not used here. The frame takes its CRC bytes from the CRCHi/CRCLo
         ' globals.
-        CRC16(Index, 6, outp)
+        CRC16(Index, 6, OUTP)
         OutBuf(6) = CRCHi
         OutBuf(7) = CRCLo
         ' SerialOut takes the last index, not a count, so 7 sends OutBuf(0) to OutBuf(7).
@@ -782,7 +768,6 @@ Module Modbus
     ''' </summary>
     Public Sub SerialOut(ByRef iNumCh As Short)
         Dim i As Short
-        Dim data(MAXBUF) As Char
 
         ' Any error from the port or the text boxes is skipped, and the loop moves on to the next
         ' byte.
@@ -836,7 +821,6 @@ Module Modbus
     'calc tx LRC
     Public Function CalcTxLRC(ByRef iNumChs As Short) As Short
         Dim i As Object
-        Dim p As Short
         Dim LRC As Short
 
         '********************************************
@@ -851,7 +835,6 @@ Module Modbus
 
     Public Function CalcRxLRC(ByRef iNumChs As Short) As Short
         Dim i As Object
-        Dim p As Short
         Dim LRC As Short
 
         '********************************************
@@ -869,7 +852,6 @@ Module Modbus
     ''' Builds and sends an 8-byte function 6 frame that writes one holding register.
     ''' </summary>
     Public Sub WriteHoldReg_Modbus(ByRef Index As Short, ByRef RTUAddr As Short, ByVal StartReg As Short, ByVal lReg As Object)
-        Dim LRC As Integer
         RxStartReg = StartReg
         RxModFunc = 6
         RxRTUAddr = RTUAddr
@@ -885,10 +867,10 @@ Module Modbus
         lReg = lReg And &HFFFF
         OutBuf(4) = lReg \ 256
         OutBuf(5) = lReg Mod 256
-        CRC16(Index, 6, outp)
+        CRC16(Index, 6, OUTP)
         OutBuf(6) = CRCHi
         OutBuf(7) = CRCLo
-        SerialOut((7))
+        SerialOut(7)
     End Sub
 
     Public Sub ReadCoils_Modbus(ByRef Index As Short, ByRef RTUAddr As Short, ByVal StartReg As Short, ByRef NoOfRegs As Short)
@@ -906,7 +888,7 @@ Module Modbus
         OutBuf(4) = NoOfRegs \ 256 'number of relays
         OutBuf(5) = NoOfRegs Mod 256
 
-        CRC16(Index, 6, outp)
+        CRC16(Index, 6, OUTP)
         OutBuf(6) = CRCHi
         OutBuf(7) = CRCLo
         SerialOut(7)
@@ -937,7 +919,7 @@ Module Modbus
         End If
         OutBuf(4) = NoOfRegs \ 256
         OutBuf(5) = NoOfRegs Mod 256
-        CRC16(Index, 6, outp)
+        CRC16(Index, 6, OUTP)
         OutBuf(6) = CRCHi
         OutBuf(7) = CRCLo
         SerialOut(7)
@@ -958,7 +940,7 @@ Module Modbus
         OutBuf(3) = StartReg Mod 256
         OutBuf(4) = NoOfRegs \ 256
         OutBuf(5) = NoOfRegs Mod 256
-        CRC16(Index, 6, outp)
+        CRC16(Index, 6, OUTP)
         OutBuf(6) = CRCHi
         OutBuf(7) = CRCLo
         SerialOut(7)
@@ -979,7 +961,7 @@ Module Modbus
         OutBuf(3) = StartReg Mod 256
         OutBuf(4) = NoOfRegs \ 256
         OutBuf(5) = NoOfRegs Mod 256
-        CRC16(Index, 6, outp)
+        CRC16(Index, 6, OUTP)
         OutBuf(6) = CRCHi
         OutBuf(7) = CRCLo
         SerialOut(7)
@@ -1018,7 +1000,7 @@ Module Modbus
         BufCnt += 4
         ' The CRC covers bytes 0 to 10. The CRC lands in bytes 11 and 12, and SerialOut(12) sends
         ' all 13.
-        CRC16(Index, BufCnt, outp)
+        CRC16(Index, BufCnt, OUTP)
         OutBuf(BufCnt) = CRCHi
         OutBuf(BufCnt + 1) = CRCLo
         SerialOut(BufCnt + 1)
@@ -1066,7 +1048,7 @@ Module Modbus
 
             Count = Count + 2
         Next i
-        CRC16(Index, Count, outp)
+        CRC16(Index, Count, OUTP)
         OutBuf(Count) = CRCHi
         OutBuf(Count + 1) = CRCLo
         SerialOut(Count + 1)
@@ -1076,7 +1058,7 @@ Module Modbus
     ''' 3/4 replies are stored. Anything else leaves the tables unchanged.
     ''' </summary>
     Public Sub StoreReadings_Modbus()
-        Dim StartReg, j, iBufCounter, NoOfRegs As Short
+        Dim j, iBufCounter, NoOfRegs As Short
         Dim i, t, b As Short
 
 
@@ -1146,9 +1128,8 @@ Module Modbus
     End Sub
 
     Public Sub ClearComPort()
-        Dim t As String
         Do While FrmMain.Comm1.BytesToRead > 0
-            t = FrmMain.Comm1.ReadByte
+            FrmMain.Comm1.ReadByte()
         Loop
     End Sub
 
@@ -1246,15 +1227,10 @@ ErrorHandler:
     ''' </summary>
     Public Sub ConvertToIEEE754(ByRef fp As Single)
 
-        Dim scale, lsb As Single
         Dim i As Object
         Dim e, m As Integer
         Dim sign As Integer
-        Dim temp_lng As Integer
-        Dim d, dmode, dinc As Object
-        Dim es As String
-        Dim ds As String
-        Dim FPvalue As Single
+        Dim d, dinc As Object
         Dim temp As Single
         Dim msb As Integer
 
@@ -1325,7 +1301,6 @@ ErrorHandler:
         ' m is below 2 ^ 23, so m \ 65536 is at most 127 and fits bits 6..0. For 1.5, m = 4194304
         ' adds 64, giving 16320, and lwd10 = 0.
         lwd32 = lwd32 Or m \ msb
-        temp_lng = 65535
         lwd10 = m Mod 65536
         'don't forget msb as well
 
