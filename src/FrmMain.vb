@@ -206,7 +206,7 @@ Friend Class FrmMain
 		CMFile1Open.Title = "Open SetUp File"
 		CMFile1Open.Filter = "All files (*.SUF)|*.SUF"
 		CMFile1Open.FilterIndex = 2
-        If CMFile1Open.ShowDialog() = DialogResult.Cancel Then Exit Sub
+        If CMFile1Open.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         gSourceFile = CMFile1Open.FileName
 		' Dir returns the bare file name when the file exists and an empty string otherwise.
 		Dim FoundFile As String = Dir(gSourceFile)
@@ -239,7 +239,7 @@ Friend Class FrmMain
 
 LoadError: 
 		FileClose(1)
-		MsgBox("Error reading from file", 0, "LOAD ERROR")
+		MsgBox("Error reading from file", MsgBoxStyle.OkOnly, "LOAD ERROR")
 	End Sub
 	
 	Public Sub mnuSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSave.Click
@@ -250,20 +250,17 @@ LoadError:
 		Exit Sub
 		
 SaveError: 
-		MsgBox("Error writing to file", 0, "SAVE ERROR")
+		MsgBox("Error writing to file", MsgBoxStyle.OkOnly, "SAVE ERROR")
 	End Sub
 	
 	Public Sub mnuSaveAs_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSaveAs.Click
 		Dim CMFile1Save As New System.Windows.Forms.SaveFileDialog
-		Dim Result As Integer
         
 		ReadDisplay()
 		CMFile1Save.Title = "Save SetUp File"
 		CMFile1Save.Filter = "All files (*.SUF)|*.SUF"
 		CMFile1Save.FileName = ""
-        Result = CMFile1Save.ShowDialog()
-        ' 2 is DialogResult.Cancel.
-        If Result = 2 Then Exit Sub
+        If CMFile1Save.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         gSourceFile = CMFile1Save.FileName
         Call SaveAFile()
     End Sub
@@ -761,7 +758,7 @@ SaveError:
         Exit Sub
 SaveError: 
         FileClose(1)
-        MsgBox("Error Saving Setup to File", 0, "SAVE ERROR")
+        MsgBox("Error Saving Setup to File", MsgBoxStyle.OkOnly, "SAVE ERROR")
     End Sub
     Private Sub Data_Received(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Comm1.DataReceived
         If Comm1.IsOpen Then
