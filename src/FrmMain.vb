@@ -210,10 +210,10 @@ Friend Class FrmMain
         gSourceFile = CMFile1Open.FileName
 		' Dir returns the bare file name when the file exists and an empty string otherwise.
 		Dim FoundFile As String = Dir(gSourceFile)
-		Dim FirstTime As Short
-		FirstTime = InStr(1, gSourceFile, FoundFile, CompareMethod.Text)
+		Dim FoundAt As Short
+		FoundAt = InStr(1, gSourceFile, FoundFile, CompareMethod.Text)
 
-        If FirstTime = 0 Or FoundFile = "" Then
+        If FoundAt = 0 Or FoundFile = "" Then
 		Else
 			' Record order must match SaveAFile exactly: the version string, then registers 3-6,
 			' 10-26 and 30-32.
@@ -268,8 +268,8 @@ SaveError:
 	Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
 		' Counts ticks. At 200 ms per tick, skip is forced clear every 21 ticks (about 4.2 s), so
 		' a missing reply does not block requests for good.
-		Static i As Byte
-        Dim percent As Integer
+		Static Ticks As Byte
+        Dim BarLength As Integer
 		' Save stays disabled until a file name has come from Load or Save As.
 		If gSourceFile = "" Then
 			mnuSave.Enabled = False
@@ -283,9 +283,9 @@ SaveError:
 		End If
 		
 		'READ
-		i = i + 1
-		If i > 20 Then
-			i = 0
+		Ticks = Ticks + 1
+		If Ticks > 20 Then
+			Ticks = 0
             skip = False
         End If
 		' Only one request goes out per tick. Each block sets skip, and skip stays set until a
@@ -498,15 +498,15 @@ SaveError:
             ' on 0-800 gives half of 3840 twips at 96 dpi, which is 1920 twips or 128 pixels.
             ' Values past either end are clamped, and a reading of exactly 0 empties the bar.
             If (Val(TxtLux.Text) <> 0) And (Val(txtLuxHi.Text) <> 0) Then
-                percent = (Val(TxtLux.Text) - Val(txtLuxLo.Text)) / (Val(txtLuxHi.Text) - Val(txtLuxLo.Text)) * VB6.PixelsToTwipsX(Shape1.Width)
+                BarLength = (Val(TxtLux.Text) - Val(txtLuxLo.Text)) / (Val(txtLuxHi.Text) - Val(txtLuxLo.Text)) * VB6.PixelsToTwipsX(Shape1.Width)
                 Shape2.BackColor = Color.Lime
-                If percent > VB6.PixelsToTwipsX(Shape1.Width) Then
+                If BarLength > VB6.PixelsToTwipsX(Shape1.Width) Then
                     Shape2.Width = Shape1.Width
                 Else
-                    If percent < 0 Then
+                    If BarLength < 0 Then
                         Shape2.Width = 0
                     Else
-                        Shape2.Width = VB6.TwipsToPixelsX(percent)
+                        Shape2.Width = VB6.TwipsToPixelsX(BarLength)
                     End If
                 End If
             Else
@@ -514,15 +514,15 @@ SaveError:
             End If
             ' Same gauge for temperature, scaled against txtTempLow and txtTempHigh.
             If (Val(TxtTemp.Text) <> 0) And (Val(txtTempHigh.Text) <> 0) Then
-                percent = (Val(TxtTemp.Text) - Val(txtTempLow.Text)) / (Val(txtTempHigh.Text) - Val(txtTempLow.Text)) * VB6.PixelsToTwipsX(Shape3.Width)
+                BarLength = (Val(TxtTemp.Text) - Val(txtTempLow.Text)) / (Val(txtTempHigh.Text) - Val(txtTempLow.Text)) * VB6.PixelsToTwipsX(Shape3.Width)
                 Shape4.BackColor = Color.Lime
-                If percent > VB6.PixelsToTwipsX(Shape3.Width) Then
+                If BarLength > VB6.PixelsToTwipsX(Shape3.Width) Then
                     Shape4.Width = Shape3.Width
                 Else
-                    If percent < 0 Then
+                    If BarLength < 0 Then
                         Shape4.Width = 0
                     Else
-                        Shape4.Width = VB6.TwipsToPixelsX(percent)
+                        Shape4.Width = VB6.TwipsToPixelsX(BarLength)
                     End If
                 End If
             Else
@@ -590,7 +590,7 @@ SaveError:
             HoldRegs(16) = HoldRegs(16) And 251
 		End If
 		'IOUT
-		If RBIModeT.Checked And RBIModeT.Checked Then
+		If RBIModeT.Checked And Not RBIModeL.Checked Then
             HoldRegs(20) = 1
             HoldRegs(22) = Val(txtILo.Text) * 10
 			HoldRegs(23) = Val(txtIHi.Text) * 10
